@@ -7,7 +7,7 @@ Partial Public Class Disponibilidad
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents inpFecFlyDesdeID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
+    Protected WithEvents inpFecFlyDesdeID As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''lstRutasID control.

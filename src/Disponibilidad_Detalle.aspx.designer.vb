@@ -97,7 +97,7 @@ Partial Public Class Disponibilidad_Detalle
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents inpCorreoID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
+    Protected WithEvents inpCorreoID As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''lstTipoPaxID control.

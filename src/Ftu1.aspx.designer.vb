@@ -124,7 +124,7 @@ Partial Public Class Ftu1
     '''Campo generado automáticamente.
     '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
     '''</remarks>
-    Protected WithEvents inpVigHastaID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
+    Protected WithEvents inpVigHastaID As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''Control chkActivoID.

@@ -8,10 +8,10 @@ Public Class Reportes
     Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
     Protected WithEvents ctrHeaderID As Global.QvFuerzaVenta.ctr_header
     Protected WithEvents lstEstatusID As Global.System.Web.UI.HtmlControls.HtmlSelect
-    Protected WithEvents inpFecFlyDesdeID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
-    Protected WithEvents inpFecFlyHastaID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
-    Protected WithEvents inpFecRegDesdeID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
-    Protected WithEvents inpFecRegHastaID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
+    Protected WithEvents inpFecFlyDesdeID As Global.System.Web.UI.HtmlControls.HtmlInputText
+    Protected WithEvents inpFecFlyHastaID As Global.System.Web.UI.HtmlControls.HtmlInputText
+    Protected WithEvents inpFecRegDesdeID As Global.System.Web.UI.HtmlControls.HtmlInputText
+    Protected WithEvents inpFecRegHastaID As Global.System.Web.UI.HtmlControls.HtmlInputText
     Protected WithEvents btnConsultaRptID As Global.System.Web.UI.HtmlControls.HtmlButton
     Protected WithEvents GrvRptCuposID As Global.System.Web.UI.WebControls.GridView
     Protected WithEvents ctrFooterID As Global.QvFuerzaVenta.ctr_footer

@@ -74,7 +74,7 @@ Partial Public Class Reserva_Detalle
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents inpEmailID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
+    Protected WithEvents inpEmailID As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''lstTipoPaxID control.

@@ -47,7 +47,7 @@ Partial Public Class Reservas
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents inpFecFlyDesdeID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
+    Protected WithEvents inpFecFlyDesdeID As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''inpFecFlyHastaID control.
@@ -56,7 +56,7 @@ Partial Public Class Reservas
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents inpFecFlyHastaID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
+    Protected WithEvents inpFecFlyHastaID As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''inpFecRegDesdeID control.
@@ -65,7 +65,7 @@ Partial Public Class Reservas
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents inpFecRegDesdeID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
+    Protected WithEvents inpFecRegDesdeID As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''inpFecRegHastaID control.
@@ -74,7 +74,7 @@ Partial Public Class Reservas
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents inpFecRegHastaID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
+    Protected WithEvents inpFecRegHastaID As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''btnConsultaID control.
