@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
-# Builds the site and starts it on 127.0.0.1: fastcgi-mono-server4 runs the pages and nginx
-# serves them. The processes keep running in the background; ./stop.sh stops them by the
-# process ids kept in .run/pids.
+# Builds the site and the SQL Server stand-in and starts them on 127.0.0.1: the stand-in
+# (stubs/SqlServer) runs db/QV_FuerzadeVenta.sql and then any .sql files named on this command
+# line, fastcgi-mono-server4 runs the pages and nginx serves them. The processes keep running in
+# the background; ./stop.sh stops them by the process ids kept in .run/pids.
 set -euo pipefail
 cd "$(dirname "$0")"
 PORT=${PORT:-8080}
@@ -10,7 +11,11 @@ RUN=$PWD/.run
 [ ! -s "$RUN/pids" ] || ./stop.sh
 mkdir -p "$RUN"
 
-dotnet build src/QvFuerzaVenta.vbproj -nologo -v q -clp:NoSummary
+dotnet build src/QvFuerzaVenta.vbproj -nologo -v q "-clp:ErrorsOnly;NoSummary"
+dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q "-clp:ErrorsOnly;NoSummary" -o "$RUN/SqlServer"
+
+dotnet "$RUN/SqlServer/SqlServer.dll" 14330 db/QV_FuerzadeVenta.sql "$@" > "$RUN/SqlServer.log" 2>&1 &
+echo $! >> "$RUN/pids"
 
 fastcgi-mono-server4 /applications=/:"$PWD/src" /socket=tcp:127.0.0.1:$FCGI_PORT \
     > "$RUN/fastcgi.log" 2>&1 &
@@ -40,9 +45,10 @@ nginx -c "$RUN/nginx.conf" -p "$RUN" -g 'daemon off;' &
 echo $! >> "$RUN/pids"
 
 for i in $(seq 1 60); do
-    curl -s -o /dev/null "http://127.0.0.1:$PORT/" && break
+    grep -q "stand-in on" "$RUN/SqlServer.log" && curl -s -o /dev/null "http://127.0.0.1:$PORT/" && break
     sleep 1
 done
+grep -q "stand-in on" "$RUN/SqlServer.log" || { cat "$RUN/SqlServer.log"; exit 1; }
 echo "QvFuerzaVenta runs on http://127.0.0.1:$PORT/ (stop it with ./stop.sh):"
 for page in src/*.aspx; do
     echo "  http://127.0.0.1:$PORT/$(basename "$page")"

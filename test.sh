@@ -3,5 +3,5 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 trap ./stop.sh EXIT
-./start.sh
+./start.sh tests/QvFuerzaVenta.Tests/datos/*.sql
 dotnet test tests/QvFuerzaVenta.Tests

@@ -62,7 +62,7 @@ Public Class Aerolinea
 
         Try
             cmd.CommandType = CommandType.StoredProcedure
-            cmd.Connection = New SqlConnection("Data Source=dbserver.example;Initial Catalog=QV_FuerzadeVenta;User ID=app_user;Password=<password>")
+            cmd.Connection = New SqlConnection(_str_Conexion)
             cmd.Connection.Open()
 
             rd = cmd.ExecuteReader

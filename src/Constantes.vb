@@ -2,5 +2,6 @@ Imports System.Data.SqlClient
 
 
 Module Constantes
-    Public Const _str_Conexion As String = "Data Source=dbserver.example;Initial Catalog=QV_FuerzadeVenta;User ID=<usuario>;Password=<clave>"
+    ' The connection string named QV_FuerzadeVenta in Web.config.
+    Public ReadOnly _str_Conexion As String = System.Configuration.ConfigurationManager.ConnectionStrings("QV_FuerzadeVenta").ConnectionString
 End Module

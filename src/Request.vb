@@ -6,7 +6,7 @@ Public Class Request
     Public Function Bloq_CuposReservados(Optional intStatus As Integer = Nothing, Optional FechaFlyDesde As String = Nothing, Optional FechaFlyHasta As String = Nothing, Optional FechaRegDesde As String = Nothing, Optional FechaRegHasta As String = Nothing, Optional idCupo As String = Nothing) As DataTable
 
         Dim dt As New DataTable
-        Dim cnx As New SqlConnection("Data Source=dbserver.example;Initial Catalog=QV_FuerzadeVenta;User ID=YOUR_DB_USER;Password=YOUR_DB_PASSWORD")
+        Dim cnx As New SqlConnection(_str_Conexion)
         Dim cmd As New SqlCommand("sp_Bloq_CuposReservados", cnx)
 
         cmd.CommandType = CommandType.StoredProcedure
@@ -60,7 +60,7 @@ Public Class Request
         Try
             'Con procedimientos almacenado--> habilitamos el command type | declaramos parametro a usar 
             cmd.CommandType = CommandType.StoredProcedure
-            cmd.Connection = New SqlConnection("Data Source=dbserver.example;Initial Catalog=QV_FuerzadeVenta;User ID=YOUR_DB_USER;Password=YOUR_DB_PASSWORD")
+            cmd.Connection = New SqlConnection(_str_Conexion)
 
             'Parametro a enviar 
             cmd.Parameters.AddWithValue("DESCRIPCION", DESCRIPCION)
@@ -120,7 +120,7 @@ Public Class Request
     Public Function Bloq_Rpt_Cupos(Optional intStatus As Integer = Nothing, Optional FechaFlyDesde As String = Nothing, Optional FechaFlyHasta As String = Nothing, Optional FechaRegDesde As String = Nothing, Optional FechaRegHasta As String = Nothing) As DataTable
 
         Dim dt As New DataTable
-        Dim cnx As New SqlConnection("Data Source=dbserver.example;Initial Catalog=QV_FuerzadeVenta;User ID=YOUR_DB_USER;Password=YOUR_DB_PASSWORD")
+        Dim cnx As New SqlConnection(_str_Conexion)
         Dim cmd As New SqlCommand("sp_Bloq_RptBloqueos", cnx)
 
         cmd.CommandType = CommandType.StoredProcedure
@@ -154,7 +154,7 @@ Public Class Request
     Public Function Bloq_LstEstatus() As DataTable
 
         Dim dt As New DataTable
-        Dim cnx As New SqlConnection("Data Source=dbserver.example;Initial Catalog=QV_FuerzadeVenta;User ID=YOUR_DB_USER;Password=YOUR_DB_PASSWORD")
+        Dim cnx As New SqlConnection(_str_Conexion)
         Dim cmd As New SqlCommand("sp_Bloq_ListEstatus", cnx)
 
         cmd.CommandType = CommandType.StoredProcedure

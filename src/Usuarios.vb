@@ -15,7 +15,7 @@ Public Class Usuarios
     Dim _bit_status As Boolean
     Dim _str_emailQV As String
     Dim _str_email As String
-    Dim _cargo As Integer
+    Dim _cargo As String
     Dim _bit_nom As Boolean
 #End Region
 #Region "GETTERS AND SETTERS"
@@ -135,7 +135,7 @@ Public Class Usuarios
         _bit_status = bitstatus
         _str_email = stremail
         _str_emailQV = stremailQV
-        _cargo = cargo
+        _cargo = strcargo
         _bit_nom = bitnom
     End Sub
 #End Region
