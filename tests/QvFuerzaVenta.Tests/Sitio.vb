@@ -14,6 +14,15 @@ Public Class Sitio
         Return Leer(Cliente.GetAsync(pagina).Result)
     End Function
 
+    ''' <summary>
+    ''' The content type that the site serves this file with.
+    ''' </summary>
+    Public Shared Function Tipo(archivo As String) As String
+        Dim respuesta As HttpResponseMessage = Cliente.GetAsync(archivo).Result
+        Assert.True(respuesta.IsSuccessStatusCode, archivo)
+        Return respuesta.Content.Headers.ContentType.MediaType
+    End Function
+
     Friend Shared Function Enviar(mensaje As HttpRequestMessage) As Pagina
         Return Leer(Cliente.SendAsync(mensaje).Result)
     End Function
@@ -46,8 +55,8 @@ Public Class Pagina
     ''' <summary>
     ''' Posts the form back as the ScriptManager does for a control inside an UpdatePanel.
     ''' </summary>
-    Public Function EnviarParcial(panel As String, control As String, argumento As String) As Pagina
-        Dim m As HttpRequestMessage = Mensaje({"ScriptManager1", panel & "|" & control, "__EVENTTARGET", control, "__EVENTARGUMENT", argumento, "__ASYNCPOST", "true"})
+    Public Function EnviarParcial(panel As String, control As String, argumento As String, ParamArray valores() As String) As Pagina
+        Dim m As HttpRequestMessage = Mensaje({"ScriptManager1", panel & "|" & control, "__EVENTTARGET", control, "__EVENTARGUMENT", argumento, "__ASYNCPOST", "true"}.Concat(valores).ToArray())
         m.Headers.Add("X-MicrosoftAjax", "Delta=true")
         Return Sitio.Enviar(m)
     End Function
@@ -72,6 +81,16 @@ Public Class Pagina
         Dim m As Match = Regex.Match(Html, "<(\w+)[^>]*\bid=""" & id & """[^>]*>(.*?)</\1>", RegexOptions.Singleline)
         Assert.True(m.Success, "no element " & id)
         Return Regex.Replace(WebUtility.HtmlDecode(Regex.Replace(m.Groups(2).Value, "<[^>]*>", " ")), "\s+", " ").Trim()
+    End Function
+
+    ''' <summary>
+    ''' The options of the select with this id, each as "value=text".
+    ''' </summary>
+    Public Function Opciones(id As String) As String()
+        Dim m As Match = Regex.Match(Html, "<select[^>]*\bid=""" & id & """[^>]*>(.*?)</select>", RegexOptions.Singleline)
+        Assert.True(m.Success, "no select " & id)
+        Return Regex.Matches(m.Groups(1).Value, "<option[^>]*value=""([^""]*)""[^>]*>([^<]*)</option>").
+            Select(Function(o) o.Groups(1).Value & "=" & WebUtility.HtmlDecode(o.Groups(2).Value)).ToArray()
     End Function
 
     ''' <summary>
