@@ -368,7 +368,7 @@ Public Class Ftu
     Sub RegistrarFtu()
 
         Dim id_ftu As String = Nothing
-        Dim dateFtu As Date = Nothing
+        Dim dateFtu As Date = Today
         ' CDate throws when the valid-until field is empty or not a date in the current culture.
         Dim dateIdaFtu As Date = CDate(Me.inpVigHastaID.Value)
 
@@ -425,10 +425,9 @@ Public Class Ftu
 
         ' // Sacando Cuenta
 
-        Clnt_Total_calc = lblClnt_TarifaID.InnerText
+        Clnt_Tfa_calc = lblClnt_TarifaID.InnerText
 
-        ' This value is overwritten a few lines below by the service-fee VAT label.
-        Clnt_IvaServfee_calc = lblClnt_IvaID.InnerText
+        Clnt_Iva_calc = lblClnt_IvaID.InnerText
 
         Clnt_TaxCms_calc = lblClnt_TaxCmsID.InnerText
 
@@ -498,12 +497,16 @@ Public Class Ftu
 
         '//GENERADOR DE DATOS
 
-        If objRequest.Registrar_FTU(Nothing, Date.MinValue, Date.MinValue, 0, Nothing, Nothing, False,
-                                    Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing,
-                                    Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing,
-                                    Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing,
-                                    Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) > 0 Then
-
+        id_ftu = objRequest.Registrar_FTU(Nothing, dateFtu, dateIdaFtu, 0, observaciones, Nothing, Me.chkActivoID.Checked,
+                                    Clnt_Tfa_calc, Clnt_Iva_calc, Clnt_TaxCms_calc, Clnt_TotalTfa_calc, Clnt_ServFee_calc, Clnt_IvaServfee_calc, Clnt_TotalServFee_calc,
+                                    Clnt_Total_calc, Coms_MontoFlas_calc, Coms_MontoQv_calc, Coms_Prdct_calc, Coms_Total_3_calc, Prov_MontoNt_calc, Prov_Comsn_calc,
+                                    Prov_IvaComsn_calc, Prov_MontoBrt_calc, Prov_TotalPagar_calc, TfaTkt_MntNtProv, IvaTkt_MntNtProv, TaxTkt_MntNtProv, TfaTkt_Coms,
+                                    IvaTkt_Coms, TaxTkt_Coms, TtlServ_MntNtProv, TtlServ_Coms, TtalProv_MntNtProv, Ttlprov_Coms,
+                                    String.Join(",", From li As ListItem In lstRutasID.Items Where li.Selected Select li.Value))
+        If id_ftu > 0 Then
+            FtuModalOpen(False)
+            Me.lblAlertID.InnerText = "FTU N° " & id_ftu & " registrada."
+            AlertModalOpen(True)
         End If
     End Sub
 
