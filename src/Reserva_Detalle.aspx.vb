@@ -28,8 +28,9 @@ Public Class Reserva_Detalle
                 nombre = dtResMas.Rows(0)(3).ToString()
                 apellido = dtResMas.Rows(0)(2).ToString()
                 cedula = dtResMas.Rows(0)(5).ToString()
-                pasaporte = dtResMas.Rows(0)(5).ToString()
+                pasaporte = dtResMas.Rows(0)(6).ToString()
                 telefono = dtResMas.Rows(0)(4).ToString()
+                email = dtResMas.Rows(0)(7).ToString()
 
                 idCodFactCliente = dtResMas.Rows(0)(13).ToString()
 

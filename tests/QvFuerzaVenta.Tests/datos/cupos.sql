@@ -10,3 +10,7 @@ VALUES ('LOCA01', 1, 'QL1001', 1, 20, 12, 1, '2018-05-30', '2018-05-01', 1),
        ('LOCB02', 1, 'QL1003', 1, 10, 7, 2, '2018-05-30', '2018-05-10', 2),
        ('LOCC03', 1, 'QL1005', 1, 15, 15, 1, '2018-06-02', '2018-05-20', 1),
        ('LOCD04', 2, 'V02201', 2, 30, 30, 2, '2018-05-30', '2018-05-05', 1);
+INSERT INTO Fv_BloqCupos_Reservas (id_cupo, str_apellido, str_nombre, str_telefono, str_cedula, str_pasaporte, str_correo, id_TipoPax, str_codfact_clnt, dt_fecRegistro)
+VALUES (1, 'Pérez', 'Ana', '0414-1111111', 'V-11111111', 'P111', 'ana@correo.example', 1, 'CF-001', '2018-05-02'),
+       (2, 'Gómez', 'Luis', '0414-2222222', 'V-22222222', 'P222', 'luis@correo.example', 1, 'CF-002', '2018-05-11'),
+       (3, 'Díaz', 'Eva', '0414-3333333', 'V-33333333', 'P333', 'eva@correo.example', 2, 'CF-003', '2018-05-21');
