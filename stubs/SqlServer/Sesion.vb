@@ -114,14 +114,12 @@ Public Class Sesion
                 resultados = Motor.EjecutarLote(sql, Nothing)
             End SyncLock
             For i As Integer = 0 To resultados.Count - 1
-                Resultados_(w, resultados(i))
+                EscribirResultado(w, resultados(i))
                 w.Bytes(Done(&HFD, If(i < resultados.Count - 1, &H11, &H10), Cuenta(resultados(i))))
             Next
             If resultados.Count = 0 Then w.Bytes(Done(&HFD, 0, 0))
         Catch ex As Exception
-            w = New Escritor()
-            w.Bytes(ErrorToken(ex.Message))
-            w.Bytes(Done(&HFD, &H2, 0))
+            Return Fallo(ex.Message, &HFD)
         End Try
         Return w.ToArray()
     End Function
@@ -149,7 +147,7 @@ Public Class Sesion
                 resultados = Motor.Llamar(nombre, argumentos, valores)
             End SyncLock
             For Each resultado As Resultado In resultados
-                Resultados_(w, resultado)
+                EscribirResultado(w, resultado)
                 w.Bytes(Done(&HFF, &H11, Cuenta(resultado)))
             Next
             For i As Integer = 0 To salidas.Count - 1
@@ -163,9 +161,7 @@ Public Class Sesion
             w.Byte1(&H79) : w.Int32(0)
             w.Bytes(Done(&HFE, 0, 0))
         Catch ex As Exception
-            w = New Escritor()
-            w.Bytes(ErrorToken(ex.Message))
-            w.Bytes(Done(&HFE, &H2, 0))
+            Return Fallo(ex.Message, &HFE)
         End Try
         Return w.ToArray()
     End Function
@@ -178,7 +174,7 @@ Public Class Sesion
     ''' COLMETADATA and one ROW a row. A column's TDS type comes from its declared type, or from
     ''' its values where it has none.
     ''' </summary>
-    Private Shared Sub Resultados_(w As Escritor, resultado As Resultado)
+    Private Shared Sub EscribirResultado(w As Escritor, resultado As Resultado)
         If resultado.Columnas.Count = 0 Then Return
         Dim n As Integer = resultado.Columnas.Count
         Dim clases(n - 1) As Clase
@@ -215,13 +211,15 @@ Public Class Sesion
         Return w.ToArray()
     End Function
 
-    Private Shared Function ErrorToken(mensaje As String) As Byte()
+    ''' <summary>An ERROR token and the DONE (or DONEPROC) that marks the request failed.</summary>
+    Private Shared Function Fallo(mensaje As String, done As Byte) As Byte()
         Dim e As New Escritor()
         e.Int32(50000) : e.Byte1(1) : e.Byte1(16)
         e.UInt16(mensaje.Length) : e.Bytes(Encoding.Unicode.GetBytes(mensaje))
         e.BVarchar("SqlServer stand-in") : e.BVarchar("") : e.Int32(1)
         Dim w As New Escritor()
         w.Token(&HAA, e)
+        w.Bytes(Sesion.Done(done, &H2, 0))
         Return w.ToArray()
     End Function
 
