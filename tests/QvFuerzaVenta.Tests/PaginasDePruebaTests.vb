@@ -29,6 +29,7 @@ Public Class PaginasDePruebaTests
         Dim pagina As Pagina = Sitio.Abrir("test.aspx")
         Dim dia As Match = Regex.Match(pagina.Html, "__doPostBack\('Calendar1','(\d+)'\)""[^>]*>15<")
         Assert.True(dia.Success)
+        Assert.Contains("__doPostBack('Calendar2'", pagina.Html)
 
         Dim respuesta As Pagina = pagina.EnviarParcial("UpdatePanel1", "Calendar1", dia.Groups(1).Value)
 
