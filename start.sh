@@ -41,7 +41,7 @@ http {
     }
 }
 CONF
-nginx -c "$RUN/nginx.conf" -p "$RUN" -g 'daemon off;' &
+nginx -c "$RUN/nginx.conf" -p "$RUN" -g 'daemon off;' > "$RUN/nginx.log" 2>&1 &
 echo $! >> "$RUN/pids"
 
 for i in $(seq 1 60); do
