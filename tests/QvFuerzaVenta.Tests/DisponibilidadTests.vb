@@ -14,7 +14,7 @@ Public Class DisponibilidadTests
     Public Sub Disponibilidad_MuestraUnaTarjetaPorCupoDelDiaEnRutaActiva()
         Dim pagina As Pagina = Sitio.Abrir("Disponibilidad.aspx")
         Dim tarjetas As String() = Regex.Matches(pagina.Html, "<li class='list-item'>.*?</li>").
-            Select(Function(m) Regex.Replace(Regex.Replace(m.Value, "<[^>]*>", " "), "\s+", " ").Trim()).ToArray()
+            Select(Function(m) Pagina.Plano(m.Value)).ToArray()
 
         Assert.Equal(2, tarjetas.Length)
         Assert.Equal("09:35 Maracaibo/Caracas 6h 50m Directo 10:40 09:35 QL1001 N° Vuelo LOCA01 Localizador 12 Cupos Bs.F 120 Seleccionar Fecha Reserva: 30-05-2018", tarjetas(0))

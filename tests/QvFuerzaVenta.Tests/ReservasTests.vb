@@ -7,7 +7,7 @@ Public Class ReservasTests
     ' The text of each row of the grid.
     Private Shared Function FilasDe(pagina As Pagina, grid As String) As String()
         Return Regex.Matches(pagina.Html.Substring(pagina.Html.IndexOf("id=""" & grid & """")), "<tr>(.*?)</tr>", RegexOptions.Singleline).
-            Skip(1).Select(Function(m) Regex.Replace(Net.WebUtility.HtmlDecode(Regex.Replace(m.Groups(1).Value, "<[^>]*>", " ")), "\s+", " ").Trim()).ToArray()
+            Skip(1).Select(Function(m) Pagina.Plano(m.Groups(1).Value)).ToArray()
     End Function
 
     Private Shared Function Consultar(pagina As String, boton As String, ParamArray filtro() As String) As Pagina

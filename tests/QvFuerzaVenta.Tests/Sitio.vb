@@ -80,7 +80,14 @@ Public Class Pagina
     Public Function Texto(id As String) As String
         Dim m As Match = Regex.Match(Html, "<(\w+)[^>]*\bid=""" & id & """[^>]*>(.*?)</\1>", RegexOptions.Singleline)
         Assert.True(m.Success, "no element " & id)
-        Return Regex.Replace(WebUtility.HtmlDecode(Regex.Replace(m.Groups(2).Value, "<[^>]*>", " ")), "\s+", " ").Trim()
+        Return Plano(m.Groups(2).Value)
+    End Function
+
+    ''' <summary>
+    ''' The text of a piece of HTML, tags removed and spaces folded.
+    ''' </summary>
+    Public Shared Function Plano(html As String) As String
+        Return Regex.Replace(WebUtility.HtmlDecode(Regex.Replace(html, "<[^>]*>", " ")), "\s+", " ").Trim()
     End Function
 
     ''' <summary>
