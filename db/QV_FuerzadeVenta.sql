@@ -8,7 +8,7 @@ CREATE TABLE dbo.Fv_BlqCupos_Aerolineas (
     str_descripcion NVARCHAR(100)
 );
 GO
--- str_ruta reads "Origen/Destino HH:MM a HH:MM".
+-- str_ruta reads "Origen/Destino HH:MM ARQ a HH:MM ARQ", the format that Ftu.RutasSeleccionadas parses.
 CREATE TABLE dbo.Fv_BlqCupos_Rutas (
     id_ruta INT IDENTITY(1,1) PRIMARY KEY,
     id_la INT,

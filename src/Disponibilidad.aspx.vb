@@ -56,20 +56,21 @@ Public Class Disponibilidad
     End Sub
 
     ''' <summary>
-    ''' Returns one row per seat block on an active route. llenardiv reads the columns by position,
-    ''' so the select list must keep this order: 0 id, 1 str_localizador, 3 str_vuelo, 4 str_ruta, 5
-    ''' departure time, 6 arrival time, 7 int_cuposRest, 10 dt_fecReserva, 11 dc_tarifa, 12 currency
-    ''' code.
+    ''' Returns one row per seat block flying today on an active route. llenardiv reads the columns
+    ''' by position, so the select list must keep this order: 0 id, 1 str_localizador, 3 str_vuelo, 4
+    ''' str_ruta, 5 departure time, 6 arrival time, 7 int_cuposRest, 10 dt_fecReserva, 11 dc_tarifa,
+    ''' 12 currency code.
     ''' </summary>
     Private Function GetData() As DataTable
         Dim query As Object = Nothing
         ' The CASE maps int_moneda 1 to Bs.F and 2 to USD. Any other value gives NULL, which
         ' ToString turns into an empty string on the card.
-        query = "SELECT CL.id,CL.str_localizador,LA.str_descripcion, CL.str_vuelo,CR.str_ruta,CR.str_hora_salida, CR.str_hora_llegada,CL.int_cuposRest,LA.id_la, CR.id_ruta,CL.dt_fecReserva,CR.dc_tarifa,CASE CL.int_moneda WHEN '1' THEN 'Bs.F' WHEN '2' THEN 'USD' END AS int_moneda FROM Desarrollo_FuerzadeVenta.dbo.Fv_BloqCupos_CuposxLocalizador AS CL INNER JOIN Desarrollo_FuerzadeVenta.dbo.Fv_BlqCupos_Aerolineas AS LA ON CL.int_la = LA.id_la INNER JOIN Desarrollo_FuerzadeVenta.dbo.Fv_BlqCupos_Rutas AS CR ON CL.id_ruta = CR.id_ruta WHERE CL.dt_fecReserva = '2018-05-30' AND CR.bit_activo = 1"
+        query = "SELECT CL.id,CL.str_localizador,LA.str_descripcion, CL.str_vuelo,CR.str_ruta,CR.str_hora_salida, CR.str_hora_llegada,CL.int_cuposRest,LA.id_la, CR.id_ruta,CL.dt_fecReserva,CR.dc_tarifa,CASE CL.int_moneda WHEN '1' THEN 'Bs.F' WHEN '2' THEN 'USD' END AS int_moneda FROM Desarrollo_FuerzadeVenta.dbo.Fv_BloqCupos_CuposxLocalizador AS CL INNER JOIN Desarrollo_FuerzadeVenta.dbo.Fv_BlqCupos_Aerolineas AS LA ON CL.int_la = LA.id_la INNER JOIN Desarrollo_FuerzadeVenta.dbo.Fv_BlqCupos_Rutas AS CR ON CL.id_ruta = CR.id_ruta WHERE CL.dt_fecReserva = @fecha AND CR.bit_activo = 1"
         Using con As New SqlConnection(_str_Conexion)
             Using cmd As New SqlCommand(query)
                 Using sda As New SqlDataAdapter()
                     cmd.Connection = con
+                    cmd.Parameters.AddWithValue("@fecha", Today.ToString("yyyy-MM-dd"))
                     sda.SelectCommand = cmd
                     Using dt As New DataTable()
                         sda.Fill(dt)

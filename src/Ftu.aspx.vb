@@ -48,9 +48,8 @@ Public Class Ftu
             Me.lblAlertID.InnerText = "Debe seleccionar por lo menos una ruta."
             AlertModalOpen(True)
         Else
-            ' The date is appended to whatever text the label already holds, formatted as
-            ' yyyy/MM/dd.
-            lbldateFtuID.InnerText = lbldateFtuID.InnerText + Today.Date.ToString("yyyy/MM/dd")
+            ' The date replaces whatever text the label already holds, formatted as yyyy/MM/dd.
+            lbldateFtuID.InnerText = Today.Date.ToString("yyyy/MM/dd")
             FTU_Calculos()
             FtuModalOpen(True)
         End If
@@ -82,14 +81,14 @@ Public Class Ftu
         For Each li As ListItem In lstRutasID.Items
             If li.Selected = True Then
                 ' The route text must split on single spaces with "origin/destination" as the
-                ' first token, departure as the second and arrival as the fourth. Fewer tokens, or
+                ' first token, departure as the second and arrival as the fifth. Fewer tokens, or
                 ' no "/", throws an index error.
                 LaCedula = Split(li.Text, " ")
                 Origen = Split(LaCedula(0).ToString, "/")
                 CiudadOrigen = Origen(0).ToString
                 CiudadDestino = Origen(1).ToString
                 time_salida = LaCedula(1).ToString
-                time_llegada = LaCedula(3).ToString
+                time_llegada = LaCedula(4).ToString
                 ' Only selected items become rows. The value comes from the list's id field.
                 tablaRutas.Rows.Add(li.Value, CiudadOrigen, CiudadDestino, time_salida, time_llegada, "Laser")
             End If
@@ -209,7 +208,7 @@ Public Class Ftu
         Dim Ttlprov_Coms As Double
 
         ' This percentage is applied both to the service fee and to the supplier commission.
-        ' VerificarForm does not check this field, so it must already hold a number here.
+        ' VerificarForm has checked that this field is not empty.
         Iva = FormatNumber(inpIvaServFeeID.Value, 2)
         Comm = FormatNumber("0.85", 2)
         ' Each FormatNumber round-trip rounds the input to two decimals before any math, so 10.456
@@ -351,6 +350,11 @@ Public Class Ftu
 
             Me.lblAlertID.InnerText = "Debe haber un valor válido para el Service Fee."
             Return 1
+
+        ElseIf Me.inpIvaServFeeID.Value = "" Then
+
+            Me.lblAlertID.InnerText = "Debe haber un valor válido para el Iva del Service Fee."
+            Return 1
         Else
             Return 0
         End If
@@ -369,7 +373,12 @@ Public Class Ftu
 
         Dim id_ftu As String = Nothing
         Dim dateFtu As Date = Today
-        ' CDate throws when the valid-until field is empty or not a date in the current culture.
+        ' The valid-until field must be a date in the current culture, or the alert says so.
+        If Not IsDate(Me.inpVigHastaID.Value) Then
+            Me.lblAlertID.InnerText = "Debe haber una fecha válida para la vigencia."
+            AlertModalOpen(True)
+            Exit Sub
+        End If
         Dim dateIdaFtu As Date = CDate(Me.inpVigHastaID.Value)
 
         Dim Iva_calc As String

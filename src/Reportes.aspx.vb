@@ -38,8 +38,8 @@ Public Class Reportes
                 lstEstatusID.DataValueField = "id_statusxbloqueo"
                 lstEstatusID.DataTextField = "Nombre"
                 lstEstatusID.DataBind()
-                ' Rpt_Bloqueos reads SelectedIndex, so this entry's position at 0 is what means
-                ' "all statuses"; adding items in front of it would shift that meaning.
+                ' Rpt_Bloqueos reads the chosen status's id through Val, so this entry, which has
+                ' no number for a value, is what means "all statuses".
                 lstEstatusID.Items.Insert(0, "Todos")
             Else
                 lstEstatusID.Items.Insert(0, "No se cargaron los datos")
@@ -61,7 +61,7 @@ Public Class Reportes
         Dim StrFechaRegDesde As String
         Dim StrFechaRegHasta As String
 
-        IntIdEstatus = lstEstatusID.SelectedIndex
+        IntIdEstatus = Val(lstEstatusID.Value)
         StrFechaFlyDesde = inpFecFlyDesdeID.Value
         StrFechaFlyHasta = inpFecFlyHastaID.Value
         StrFechaRegDesde = inpFecRegDesdeID.Value
@@ -70,15 +70,16 @@ Public Class Reportes
         If IntIdEstatus = 0 And StrFechaFlyDesde = "" And StrFechaFlyHasta = "" And StrFechaRegDesde = "" And StrFechaRegHasta = "" Then
             Dim DtRptCupos As DataTable = objRequest.Bloq_Rpt_Cupos(IntIdEstatus, StrFechaFlyDesde, StrFechaFlyHasta, StrFechaRegDesde, StrFechaRegHasta)
 
-            If Not DtRptCupos Is Nothing Or DtRptCupos.Rows.Count > 0 Then
+            If Not DtRptCupos Is Nothing OrElse DtRptCupos?.Rows.Count > 0 Then
                 Try
                     GrvRptCuposID.DataSource = DtRptCupos
+                    GrvRptCuposID.EmptyDataText = "No hay resultados."
                     GrvRptCuposID.DataBind()
                     GrvRptCuposID.UseAccessibleHeader = True
-                    ' HeaderRow exists only after DataBind, so this must follow it. Setting
-                    ' TableHeader makes the header render inside a thead element.
-                    GrvRptCuposID.HeaderRow.TableSection = TableRowSection.TableHeader
-                    GrvRptCuposID.EmptyDataText = "No hay resultados."
+                    ' HeaderRow exists only after DataBind, and only when there are rows, so this
+                    ' must follow it. Setting TableHeader makes the header render inside a thead
+                    ' element.
+                    If GrvRptCuposID.HeaderRow IsNot Nothing Then GrvRptCuposID.HeaderRow.TableSection = TableRowSection.TableHeader
                 Catch ex As Exception
 
                 End Try
@@ -86,13 +87,13 @@ Public Class Reportes
         Else
             Dim DtRptCupos As DataTable = objRequest.Bloq_Rpt_Cupos(IntIdEstatus, StrFechaFlyDesde, StrFechaFlyHasta, StrFechaRegDesde, StrFechaRegHasta)
 
-            If Not DtRptCupos Is Nothing Or DtRptCupos.Rows.Count > 0 Then
+            If Not DtRptCupos Is Nothing OrElse DtRptCupos?.Rows.Count > 0 Then
                 Try
                     GrvRptCuposID.DataSource = DtRptCupos
+                    GrvRptCuposID.EmptyDataText = "No hay resultados."
                     GrvRptCuposID.DataBind()
                     GrvRptCuposID.UseAccessibleHeader = True
-                    GrvRptCuposID.HeaderRow.TableSection = TableRowSection.TableHeader
-                    GrvRptCuposID.EmptyDataText = "No hay resultados."
+                    If GrvRptCuposID.HeaderRow IsNot Nothing Then GrvRptCuposID.HeaderRow.TableSection = TableRowSection.TableHeader
                 Catch ex As Exception
 
                 End Try

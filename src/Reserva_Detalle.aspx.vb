@@ -16,9 +16,8 @@ Public Class Reserva_Detalle
         Dim idCodFactCliente As String = Nothing
 
 
-        idCusResv = Me.Request.QueryString("id").ToString()
-
         Try
+            idCusResv = Me.Request.QueryString("id").ToString()
 
             Dim dtResMas As DataTable = objRequest.Bloq_CuposReservados(0, Nothing, Nothing, Nothing, Nothing, idCusResv)
 

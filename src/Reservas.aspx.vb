@@ -32,7 +32,7 @@ Public Class Reservas
     Public Sub GrvCuposReservados()
 
         'Identificadores
-        Dim iEstatus As Integer = lstEstatusID.SelectedIndex
+        Dim iEstatus As Integer = Val(lstEstatusID.Value)
         Dim fecFlyDesde As String = inpFecFlyDesdeID.Value
         Dim fecFlyHasta As String = inpFecFlyHastaID.Value
         Dim fecRegDesde As String = inpFecRegDesdeID.Value
@@ -46,13 +46,13 @@ Public Class Reservas
             dt = objRequest.Bloq_CuposReservados(iEstatus, fecFlyDesde, fecFlyHasta, fecRegDesde, fecRegHasta, Nothing)
         End If
 
-        If Not dt Is Nothing = True Or dt.Rows.Count > 0 Then
+        If Not dt Is Nothing = True OrElse dt?.Rows.Count > 0 Then
             Try
                 GrvCuposRsvID.DataSource = dt
+                GrvCuposRsvID.EmptyDataText = "No hay resultados."
                 GrvCuposRsvID.DataBind()
                 GrvCuposRsvID.UseAccessibleHeader = True
-                GrvCuposRsvID.HeaderRow.TableSection = TableRowSection.TableHeader
-                GrvCuposRsvID.EmptyDataText = "No hay resultados."
+                If GrvCuposRsvID.HeaderRow IsNot Nothing Then GrvCuposRsvID.HeaderRow.TableSection = TableRowSection.TableHeader
             Catch ex As Exception
             End Try
         End If

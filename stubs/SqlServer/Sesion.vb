@@ -2,9 +2,9 @@ Imports System.Net.Sockets
 
 ''' <summary>
 ''' One client connection, spoken in TDS 7.4: pre-login (no encryption), login (any user is
-''' accepted), SQL batches and RPC calls of stored procedures. Each request is read whole, run
-''' on the engine and answered with the tokens that SqlClient reads, split into packets of the
-''' size that the client asked for at login.
+''' accepted), SQL batches, RPC calls of stored procedures and sp_executesql (a query with
+''' parameters). Each request is read whole, run on the engine and answered with the tokens
+''' that SqlClient reads, split into packets of the size that the client asked for at login.
 ''' </summary>
 Public Class Sesion
     Private Shared ReadOnly Collation As Byte() = {&H9, &H4, &HD0, &H0, &H34}
@@ -133,18 +133,29 @@ Public Class Sesion
             r.UInt16()
             Dim argumentos As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
             Dim salidas As New List(Of (Nombre As String, Tipo As Byte, Largo As Integer))
+            Dim sinNombre As New List(Of Object)
             While Not r.Fin
                 Dim param As String = r.Texto(r.Byte1())
                 Dim estado As Byte = r.Byte1()
                 Dim tipo As Byte, largo As Integer
                 Dim valor As Object = r.Valor(tipo, largo)
-                If (estado And 2) = 0 Then argumentos(param) = valor
+                If param = "" Then
+                    sinNombre.Add(valor)
+                ElseIf (estado And 2) = 0 Then
+                    argumentos(param) = valor
+                End If
                 If (estado And 1) = 1 Then salidas.Add((param, tipo, largo))
             End While
             Dim valores As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
             Dim resultados As List(Of Resultado)
             SyncLock Motor
-                resultados = Motor.Llamar(nombre, argumentos, valores)
+                ' sp_executesql (procedure 10) takes the statement and the parameters' declarations
+                ' unnamed, then the parameters.
+                If nombre = "#10" OrElse nombre.EndsWith("sp_executesql", StringComparison.OrdinalIgnoreCase) Then
+                    resultados = Motor.EjecutarLote(CStr(sinNombre(0)), argumentos)
+                Else
+                    resultados = Motor.Llamar(nombre, argumentos, valores)
+                End If
             End SyncLock
             For Each resultado As Resultado In resultados
                 EscribirResultado(w, resultado)

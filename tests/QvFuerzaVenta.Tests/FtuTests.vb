@@ -6,11 +6,15 @@ Public Class FtuTests
     Private Shared ReadOnly Formulario As String() = {"inpTarifaID", "85", "inpComisionID", "10", "inpIvaID", "13.6", "inpTasaID", "5",
         "inpServFeeID", "20", "inpIvaServFeeID", "16", "lstRutasID", "1", "inpVigHastaID", "2027-01-31", "chkActivoID", "on", "txtObservID", "Grupo escolar"}
 
+    ' The form without the fields named.
+    Private Shared Function FormularioSin(sin() As String) As IEnumerable(Of String)
+        Return Enumerable.Range(0, Formulario.Length \ 2).
+            Where(Function(i) Not sin.Contains(Formulario(2 * i))).SelectMany(Function(i) {Formulario(2 * i), Formulario(2 * i + 1)})
+    End Function
+
     ' Generates the FTU from the form, leaving out the fields named.
     Private Shared Function Generar(ParamArray sin() As String) As Pagina
-        Dim valores As IEnumerable(Of String) = Enumerable.Range(0, Formulario.Length \ 2).
-            Where(Function(i) Not sin.Contains(Formulario(2 * i))).SelectMany(Function(i) {Formulario(2 * i), Formulario(2 * i + 1)})
-        Return Sitio.Abrir("Ftu.aspx").Enviar(valores.Concat({"__EVENTTARGET", "lnkGenerarFtuID"}).ToArray())
+        Return Sitio.Abrir("Ftu.aspx").Enviar(FormularioSin(sin).Concat({"__EVENTTARGET", "lnkGenerarFtuID"}).ToArray())
     End Function
 
     Private Shared Function Visible(pagina As Pagina, id As String) As Boolean
@@ -19,7 +23,7 @@ Public Class FtuTests
 
     <Fact>
     Public Sub Ftu_ListaLasRutas()
-        Assert.Equal({"1=Maracaibo/Caracas 09:35 a 10:40", "2=Caracas/Porlamar 13:10 a 14:00"}, Sitio.Abrir("Ftu.aspx").Opciones("lstRutasID"))
+        Assert.Equal({"1=Maracaibo/Caracas 09:35 ARQ a 10:40 ARQ", "2=Caracas/Porlamar 13:10 ARQ a 14:00 ARQ"}, Sitio.Abrir("Ftu.aspx").Opciones("lstRutasID"))
     End Sub
 
     <Fact>
@@ -46,11 +50,15 @@ Public Class FtuTests
     End Sub
 
     <Fact>
-    Public Sub Ftu_GenerarSinTarifaOSinRutaMuestraLaAlerta()
+    Public Sub Ftu_GenerarConUnCampoVacioOSinRutaMuestraLaAlerta()
         Dim pagina As Pagina = Generar("inpTarifaID")
         Assert.True(Visible(pagina, "AlertModalID"))
         Assert.False(Visible(pagina, "FtuModalID"))
         Assert.Equal("Debe haber un valor válido para la tarifa.", pagina.Texto("lblAlertID"))
+
+        pagina = Generar("inpIvaServFeeID")
+        Assert.True(Visible(pagina, "AlertModalID"))
+        Assert.Equal("Debe haber un valor válido para el Iva del Service Fee.", pagina.Texto("lblAlertID"))
 
         pagina = Generar("lstRutasID")
         Assert.True(Visible(pagina, "AlertModalID"))
@@ -70,7 +78,7 @@ Public Class FtuTests
         Dim mensaje As String = pagina.Texto("lblAlertID")
         Assert.Matches("^FTU N° \d+ registrada\.$", mensaje)
 
-        Using cnx As New SqlConnection("Data Source=127.0.0.1,14330;Initial Catalog=QV_FuerzadeVenta;User ID=qv;Password=qv")
+        Using cnx As New SqlConnection(Sitio.BaseDeDatos)
             cnx.Open()
             Using rd As SqlDataReader = New SqlCommand("SELECT * FROM Fv_BloqFtu", cnx).ExecuteReader()
                 Dim fila As Dictionary(Of String, String) = Nothing
@@ -97,10 +105,18 @@ Public Class FtuTests
     End Sub
 
     <Fact>
+    Public Sub Ftu_GuardarSinVigenciaMuestraLaAlerta()
+        Dim pagina As Pagina = Generar().Enviar(FormularioSin({"inpVigHastaID"}).Concat({"__EVENTTARGET", "btnGuardarFtuID"}).ToArray())
+
+        Assert.True(Visible(pagina, "AlertModalID"))
+        Assert.Equal("Debe haber una fecha válida para la vigencia.", pagina.Texto("lblAlertID"))
+    End Sub
+
+    <Fact>
     Public Sub Ftu1_ListaRutasYAerolineas()
         Dim pagina As Pagina = Sitio.Abrir("Ftu1.aspx")
 
-        Assert.Equal({"1=Maracaibo/Caracas 09:35 a 10:40", "2=Caracas/Porlamar 13:10 a 14:00"}, pagina.Opciones("lstRutasID"))
+        Assert.Equal({"1=Maracaibo/Caracas 09:35 ARQ a 10:40 ARQ", "2=Caracas/Porlamar 13:10 ARQ a 14:00 ARQ"}, pagina.Opciones("lstRutasID"))
         Assert.Equal({"1=Laser", "2=Conviasa"}, pagina.Opciones("lstLaID"))
     End Sub
 End Class

@@ -8,6 +8,8 @@ Imports System.Text.RegularExpressions
 ''' </summary>
 Public Class Sitio
     Public Shared ReadOnly Base As String = If(Environment.GetEnvironmentVariable("QV_URL"), "http://127.0.0.1:8080/")
+    ' The SQL Server stand-in that ./start.sh starts.
+    Public Const BaseDeDatos As String = "Data Source=127.0.0.1,14330;Initial Catalog=QV_FuerzadeVenta;User ID=qv;Password=qv"
     Private Shared ReadOnly Cliente As New HttpClient() With {.BaseAddress = New Uri(Base)}
 
     Public Shared Function Abrir(pagina As String) As Pagina
