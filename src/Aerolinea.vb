@@ -77,6 +77,7 @@ Public Class Aerolinea
             cmd.Connection.Close()
 
         Catch ex As Exception
+            cmd.Connection.Close()
             ' On any exception the method returns Nothing, not an empty or partial list, so
             ' callers must check for Nothing.
             lst_aerolinea = Nothing

@@ -81,6 +81,7 @@ Public Class Monedas
             cmd.Connection.Close()
 
         Catch ex As Exception
+            cmd.Connection.Close()
             listaMonedas = Nothing
             Return listaMonedas
         End Try

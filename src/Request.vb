@@ -17,14 +17,14 @@ Public Class Request
         cmd.Parameters.AddWithValue("DTREGHASTA", IIf(FechaRegHasta = "", DBNull.Value, FechaRegHasta))
         cmd.Parameters.AddWithValue("IDCUPO", IIf(idCupo = "", DBNull.Value, idCupo))
 
-        'Filtrar Tabla
-        cmd.Connection.Open()
-        cmd.ExecuteNonQuery()
-
-
-        Dim da As New SqlDataAdapter(cmd)
-
         Try
+            'Filtrar Tabla
+            cmd.Connection.Open()
+            cmd.ExecuteNonQuery()
+
+
+            Dim da As New SqlDataAdapter(cmd)
+
             'llenar Datatable
             da.Fill(dt)
 
@@ -130,13 +130,13 @@ Public Class Request
         cmd.Parameters.AddWithValue("DTREGDESDE", IIf(FechaRegDesde = "", DBNull.Value, FechaRegDesde))
         cmd.Parameters.AddWithValue("DTREGHASTA", IIf(FechaRegHasta = "", DBNull.Value, FechaRegHasta))
 
-        'Filtrar Tabla
-        cmd.Connection.Open()
-        cmd.ExecuteNonQuery()
-
-        Dim da As New SqlDataAdapter(cmd)
-
         Try
+            'Filtrar Tabla
+            cmd.Connection.Open()
+            cmd.ExecuteNonQuery()
+
+            Dim da As New SqlDataAdapter(cmd)
+
             'llenar Datatable
             da.Fill(dt)
 

@@ -138,6 +138,7 @@ Public Class Rutas
             cmd.Connection.Close()
 
         Catch ex As Exception
+            cmd.Connection.Close()
             listaRutas = Nothing
             Return listaRutas
         End Try

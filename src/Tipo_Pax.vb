@@ -80,10 +80,10 @@ Public Class Tipo_Pax
             While reader.Read
                 listaTipoPax.Add(
                                   New Tipo_Pax(
-                                                IIf(reader.Item("id_TipoPax").ToString = "", "-", reader.Item("id_TipoPax")) _
+                                                IIf(reader.Item("id_TipoPax").ToString = "", "0", reader.Item("id_TipoPax")) _
                                                 , IIf(reader.Item("Codigo").ToString = "", "-", reader.Item("Codigo")) _
                                                 , IIf(reader.Item("Descripcion").ToString = "", "-", reader.Item("Descripcion")) _
-                                                , IIf(reader.Item("Bit_Sabre").ToString = "", "-", reader.Item("Bit_Sabre")) _
+                                                , IIf(reader.Item("Bit_Sabre").ToString = "", "0", reader.Item("Bit_Sabre")) _
                                                 , IIf(reader.Item("Bit_Kiu").ToString = "", "0", reader.Item("Bit_Kiu"))
                                             )
                 )
@@ -92,6 +92,7 @@ Public Class Tipo_Pax
             cmd.Connection.Close()
 
         Catch ex As Exception
+            cmd.Connection.Close()
             listaTipoPax = Nothing
             Return listaTipoPax
         End Try

@@ -176,6 +176,7 @@ Public Class Usuarios
             cmd.Connection.Close()
 
         Catch ex As Exception
+            cmd.Connection.Close()
             listaUsuarios = Nothing
             Return listaUsuarios
         End Try

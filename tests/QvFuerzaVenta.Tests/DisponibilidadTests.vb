@@ -42,7 +42,7 @@ Public Class DisponibilidadTests
 
         Assert.Equal("Dni Nombres Apellidos Pasaporte Telefono Correo Tipo_Pax CodFact_Clnt", pagina.Texto("gvDisponPaxID"))
         Assert.Equal(8, Regex.Matches(pagina.Html, "<td>&nbsp;</td>").Count)
-        Assert.Equal({"1=Adulto", "2=Niño"}, pagina.Opciones("lstTipoPaxID"))
+        Assert.Equal({"1=Adulto", "2=Niño", "3=Infante"}, pagina.Opciones("lstTipoPaxID"))
     End Sub
 
     <Fact>

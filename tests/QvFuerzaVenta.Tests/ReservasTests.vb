@@ -66,7 +66,7 @@ Public Class ReservasTests
 
         Assert.Equal({"Ana", "Pérez", "V-11111111", "P111", "0414-1111111", "ana@correo.example", "CF-001"},
                      {"txtNombreID", "txtApellidoID", "txtCedulaID", "txtPasaporteID", "txtTelefonoID", "inpEmailID", "txtCodFactClntID"}.Select(Function(id) Net.WebUtility.HtmlDecode(valor(id))))
-        Assert.Equal({"1=Adulto", "2=Niño"}, pagina.Opciones("lstTipoPaxID"))
+        Assert.Equal({"1=Adulto", "2=Niño", "3=Infante"}, pagina.Opciones("lstTipoPaxID"))
 
         ' Without an id the form opens blank.
         Assert.DoesNotContain("value=", Sitio.Abrir("Reserva_Detalle.aspx").Etiqueta("txtNombreID"))

@@ -3,7 +3,7 @@ INSERT INTO Fv_BlqCupos_Rutas (id_la, str_origen, str_destino, str_hora_salida, 
 VALUES (1, 'Maracaibo', 'Caracas', '09:35', '10:40', 'Maracaibo/Caracas 09:35 ARQ a 10:40 ARQ', 120, 1),
        (2, 'Caracas', 'Porlamar', '13:10', '14:00', 'Caracas/Porlamar 13:10 ARQ a 14:00 ARQ', 95, 0);
 INSERT INTO Fv_BloqCupos_Monedas (País, Moneda, Codigo) VALUES ('Venezuela', 'Bolívar', 'VES'), ('Estados Unidos', 'Dólar', 'USD');
-INSERT INTO Fv_TipoPax (Codigo, Descripcion, Bit_Sabre, Bit_Kiu) VALUES ('ADT', 'Adulto', 1, 1), ('CHD', 'Niño', 1, 0);
+INSERT INTO Fv_TipoPax (Codigo, Descripcion, Bit_Sabre, Bit_Kiu) VALUES ('ADT', 'Adulto', 1, 1), ('CHD', 'Niño', 1, 0), ('INF', 'Infante', NULL, 0);
 INSERT INTO Fv_BloqCupos_Estatus (Nombre) VALUES ('Activo'), ('Vendido'), ('Bloqueado'), ('Anulado');
 DELETE FROM Fv_BloqCupos_Estatus WHERE Nombre = 'Bloqueado';
 INSERT INTO Fv_BloqCupos_CuposxLocalizador (str_localizador, int_la, str_vuelo, id_ruta, int_cupos, int_cuposRest, int_moneda, dt_fecReserva, dt_fecRegistro, id_statusxbloqueo)
