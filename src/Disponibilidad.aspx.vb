@@ -90,25 +90,25 @@ Public Class Disponibilidad
 
 
         Dim dt As DataTable = Nothing
-        Dim saler As String = Nothing
+        Dim horaSalida As String = Nothing
         Dim horaLlegada As String = Nothing
         Dim vuelo As String = Nothing
         Dim localizador As String = Nothing
         Dim cupos As String = Nothing
         Dim fechaSalida As String = Nothing
-        Dim monedaId As String = Nothing
+        Dim moneda As String = Nothing
 
         Dim arrayRuta As String() = Nothing
         Dim tarifa As String = Nothing
         Dim idFila As String = Nothing
         Dim fechacast As Date
-        Dim _sbQuery As Text.StringBuilder
+        Dim _sbTarjetas As Text.StringBuilder
         Dim _literal As Literal
         Try
             dt = GetData()
             ' With no rows, no Literal is added and the placeholder stays empty.
             If dt.Rows.Count > 0 Then
-                _sbQuery = New Text.StringBuilder
+                _sbTarjetas = New Text.StringBuilder
                 Dim a As Integer = 0
 
                 ' a indexes the current row and must advance once per pass. The row variable
@@ -116,15 +116,14 @@ Public Class Disponibilidad
                 For Each row As DataRow In dt.Rows
 
                     idFila = dt.Rows(a)(0).ToString()
-                    saler = dt.Rows(a)(5).ToString()
+                    horaSalida = dt.Rows(a)(5).ToString()
                     horaLlegada = dt.Rows(a)(6).ToString()
                     vuelo = dt.Rows(a)(3).ToString()
                     localizador = dt.Rows(a)(1).ToString()
                     cupos = dt.Rows(a)(7).ToString()
-                    ' Column 11 is dc_tarifa and column 12 is the currency code, so monedaId holds
-                    ' the fare and tarifa holds the currency.
-                    monedaId = dt.Rows(a)(11).ToString()
-                    tarifa = dt.Rows(a)(12).ToString()
+                    ' Column 11 is dc_tarifa and column 12 is the currency code.
+                    tarifa = dt.Rows(a)(11).ToString()
+                    moneda = dt.Rows(a)(12).ToString()
                     ' The date goes to text and back, so CDate parses it with the server's current
                     ' culture. The yyy pattern still prints a four-digit year in full.
                     fechacast = CDate(dt.Rows(a)(10).ToString())
@@ -137,7 +136,7 @@ Public Class Disponibilidad
 
                     ' The Seleccionar link gets the row id as its element id, which myFunction
                     ' receives through this.
-                    _sbQuery.Append("<li class='list-item'><div class='list-item-inner'>" +
+                    _sbTarjetas.Append("<li class='list-item'><div class='list-item-inner'>" +
                                             "<div class='list-item-footer' style='margin-left: 0;'>" +
                                                 "<div class='list-item-logo'>" +
                                                     "<img src='../../../img/la/laser_2.png' alt='' style='height:100px;width:80%;border-radius: 50%;'/>" +
@@ -147,7 +146,7 @@ Public Class Disponibilidad
                                                     "<div class='list-item-top'>" +
                                                         "<div class='list-item-content'>" +
                                                             "<div class='list-item-content-left'>" +
-                                                                "<div class='text-bold text-base'><h6 class='text-bold list-item-price'>" + saler + "</h6></div>" +
+                                                                "<div class='text-bold text-base'><h6 class='text-bold list-item-price'>" + horaSalida + "</h6></div>" +
                                                                 "<span class='small reveal-block'>" + arrayRuta(0) + "</span>" +
                                                             "</div>" +
                                                             "<div class='list-item-content-line-wrapper small'>" +
@@ -182,8 +181,8 @@ Public Class Disponibilidad
                                                 "</div>" +
                                             "</div>" +
                                             "<div class='list-item-footer'>" +
-                                                "<span class='small'>" + tarifa + "</span>" +
-                                                    "<h5 class='text-bold list-item-price'>" + monedaId + "</h5>" +
+                                                "<span class='small'>" + moneda + "</span>" +
+                                                    "<h5 class='text-bold list-item-price'>" + tarifa + "</h5>" +
                                                     "<a id='" + idFila + "' onclick='myFunction(this)' class='btn btn-info btn-xs btn-no-shadow' href='#'>Seleccionar</a>" +
                                             "</div>" +
                                        "</div>" +
@@ -195,7 +194,7 @@ Public Class Disponibilidad
                     a = a + 1
                 Next
                 _literal = New Literal
-                _literal.Text = _sbQuery.ToString
+                _literal.Text = _sbTarjetas.ToString
                 plcHold_TestID.Controls.Add(_literal)
 
             End If
