@@ -58,7 +58,7 @@ Public Class Ftu
     Function RutasSeleccionadas()
         Dim cols As Collection = New Collection
         Dim tablaRutas As DataTable = New DataTable()
-        Dim LaCedula() As String = Nothing
+        Dim PartesRuta() As String = Nothing
 
         Dim Origen() As String = Nothing
         Dim Destino() As String = Nothing
@@ -83,12 +83,12 @@ Public Class Ftu
                 ' The route text must split on single spaces with "origin/destination" as the
                 ' first token, departure as the second and arrival as the fifth. Fewer tokens, or
                 ' no "/", throws an index error.
-                LaCedula = Split(li.Text, " ")
-                Origen = Split(LaCedula(0).ToString, "/")
-                CiudadOrigen = Origen(0).ToString
-                CiudadDestino = Origen(1).ToString
-                time_salida = LaCedula(1).ToString
-                time_llegada = LaCedula(4).ToString
+                PartesRuta = Split(li.Text, " ")
+                Origen = Split(PartesRuta(0), "/")
+                CiudadOrigen = Origen(0)
+                CiudadDestino = Origen(1)
+                time_salida = PartesRuta(1)
+                time_llegada = PartesRuta(4)
                 ' Only selected items become rows. The value comes from the list's id field.
                 tablaRutas.Rows.Add(li.Value, CiudadOrigen, CiudadDestino, time_salida, time_llegada, "Laser")
             End If
@@ -118,7 +118,6 @@ Public Class Ftu
     ''' </summary>
     Public Sub FtuModalOpen(ByVal bitOpen As Boolean)
 
-        Dim bitTrue As Boolean = True
         Select Case bitOpen
 
             Case False
@@ -127,7 +126,7 @@ Public Class Ftu
                 FtuModalID.Style.Add("visibility", "hidden")
                 FtuModalID.Style.Remove("opacity")
 
-            Case bitTrue
+            Case True
                 FtuModalID.Style.Add("visibility", "visible")
                 FtuModalID.Style.Add("opacity", "1")
         End Select
@@ -136,14 +135,13 @@ Public Class Ftu
 
     Public Sub AlertModalOpen(ByVal bitOpen As Boolean)
 
-        Dim bitTrue As Boolean = True
         Select Case bitOpen
 
             Case False
                 AlertModalID.Style.Add("visibility", "hidden")
                 AlertModalID.Style.Remove("opacity")
 
-            Case bitTrue
+            Case True
                 AlertModalID.Style.Add("visibility", "visible")
                 AlertModalID.Style.Add("opacity", "1")
         End Select
@@ -236,12 +234,10 @@ Public Class Ftu
 
         '// TOTALES
 
-        Dim N1 As Double = 0
-        N1 = Clnt_Tfa + Clnt_Iva + Tax
-        tdTtlServ_MntNtProvID.InnerText = FormatNumber(N1, 2)
-        Dim N2 As Double = 0
-        N2 = N1
-        tdTtlProv_MntNtProvID.InnerText = FormatNumber(N2, 2)
+        TtlServ_MntNtProv = Clnt_Tfa + Clnt_Iva + Tax
+        tdTtlServ_MntNtProvID.InnerText = FormatNumber(TtlServ_MntNtProv, 2)
+        TtalProv_MntNtProv = TtlServ_MntNtProv
+        tdTtlProv_MntNtProvID.InnerText = FormatNumber(TtalProv_MntNtProv, 2)
 
         TfaTkt_Coms = 0
         ' Grosses the fare up to a commission base by dividing by 0.85. For example, a fare of 85
