@@ -49,11 +49,11 @@ Public Class Reserva_Detalle
 
     Public Sub listarTipoPax()
 
-        Dim dt_TipoPax As List(Of Tipo_Pax)
-        Dim dt As New Tipo_Pax(0, Nothing, Nothing, False, False)
-        dt_TipoPax = dt.listarTipoPax()
+        Dim lst_TipoPax As List(Of Tipo_Pax)
+        Dim _objPaxType As New Tipo_Pax(0, Nothing, Nothing, False, False)
+        lst_TipoPax = _objPaxType.listarTipoPax()
 
-        lstTipoPaxID.DataSource = dt_TipoPax
+        lstTipoPaxID.DataSource = lst_TipoPax
         lstTipoPaxID.DataValueField = "id"
         lstTipoPaxID.DataTextField = "str_Descripcion"
         lstTipoPaxID.DataBind()

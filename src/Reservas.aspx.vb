@@ -46,7 +46,7 @@ Public Class Reservas
             dt = objRequest.Bloq_CuposReservados(iEstatus, fecFlyDesde, fecFlyHasta, fecRegDesde, fecRegHasta, Nothing)
         End If
 
-        If Not dt Is Nothing = True OrElse dt?.Rows.Count > 0 Then
+        If Not dt Is Nothing OrElse dt?.Rows.Count > 0 Then
             Try
                 GrvCuposRsvID.DataSource = dt
                 GrvCuposRsvID.EmptyDataText = "No hay resultados."
@@ -65,11 +65,11 @@ Public Class Reservas
     Private Sub GrvCuposRsvID_RowCommand(sender As Object, e As GridViewCommandEventArgs) Handles GrvCuposRsvID.RowCommand
         If (e.CommandName = "editReg") Then
             Dim qString As String = ""
-            Dim pIDSalRepDet As Integer = 0
-            pIDSalRepDet = Convert.ToInt32(e.CommandArgument)
-            If pIDSalRepDet > 0 Then
+            Dim idReserva As Integer = 0
+            idReserva = Convert.ToInt32(e.CommandArgument)
+            If idReserva > 0 Then
                 'id
-                qString = "id=" & pIDSalRepDet
+                qString = "id=" & idReserva
                 Response.Redirect("Reserva_Detalle.aspx?" & qString)
             End If
         End If
