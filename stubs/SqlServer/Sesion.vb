@@ -223,14 +223,14 @@ Public Class Sesion
     End Function
 
     ''' <summary>An ERROR token and the DONE (or DONEPROC) that marks the request failed.</summary>
-    Private Shared Function Fallo(mensaje As String, done As Byte) As Byte()
+    Private Shared Function Fallo(mensaje As String, tokenDone As Byte) As Byte()
         Dim e As New Escritor()
         e.Int32(50000) : e.Byte1(1) : e.Byte1(16)
         e.UInt16(mensaje.Length) : e.Bytes(Encoding.Unicode.GetBytes(mensaje))
         e.BVarchar("SqlServer stand-in") : e.BVarchar("") : e.Int32(1)
         Dim w As New Escritor()
         w.Token(&HAA, e)
-        w.Bytes(Sesion.Done(done, &H2, 0))
+        w.Bytes(Done(tokenDone, &H2, 0))
         Return w.ToArray()
     End Function
 
